@@ -61,10 +61,8 @@ End Sub
     'read comet.ini
 
             do while sr.Peek() >= 0
-            ' Each pass reads two lines, and only the second is checked, so every other line of
-            ' the file is skipped.
-            System.Console.WriteLine(SR.ReadLine())
             item=sr.readline()
+            System.Console.WriteLine(item)
             item=UCase(item)
             item=Trim(item)
             sizeofprog=sizeofprog+1
@@ -85,8 +83,7 @@ End Sub
             PNAME=MID(NAMEPROG3,2,8) 
             pname=TRIM(PNAME)
 
-            ' sizeofprog counts passes, so names found in the first 20 passes (first 40 lines) are
-            ' not listed.
+            ' sizeofprog counts lines, so names found in the first 20 lines are not listed.
             if sizeofprog>20 then
             ListBox2.Items.Add(pname)
             end if

@@ -54,6 +54,17 @@ Public Class LocisTests
         Assert.False(File.Exists(Path.Combine(folder, "COMET.LOG")))
     End Sub
 
+    <Fact>
+    Public Sub DoubleClickStartsCometWithTheChosenName()
+        ' Lines 21 to 25: NAME= on odd and even lines, one that is not NAME, one name over 8 characters.
+        Dim lines = Enumerable.Range(1, 20).Select(Function(n) If(n = 3, "NAME=EARLY;", $"LINE{n}={n}")).ToList()
+        lines.AddRange({"NAME=alpha;", "NAME=bravo;", "PATH=C:\COMET", "NAME=charlie;", "name=deltaechofox;"})
+        StartLocis(String.Join(vbCrLf, lines))
+        Click(100, 74 + 14 * 3, 2)
+        Assert.Equal("/HIDE /PN=DELTAECH", CometLog())
+        Assert.True(locis.WaitForExit(10000))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If locis IsNot Nothing AndAlso Not locis.HasExited Then locis.Kill()
         Directory.Delete(folder, True)
