@@ -39,7 +39,7 @@ End Sub
             strCommandLine = environment.CommandLine
             strCommandLine = UCase(strCommandLine) 
             LENGHT = LEN(strCommandLine) 
-            Dim Index As int32 = strCommandLine.IndexOf("/") 
+            Dim Index As int32 = strCommandLine.IndexOf(" /")+1 
 
             fullpath=system.windows.forms.application.startuppath+"\COMET.EXE "
              if Index>0 then

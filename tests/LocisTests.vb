@@ -65,6 +65,13 @@ Public Class LocisTests
         Assert.True(locis.WaitForExit(10000))
     End Sub
 
+    <Fact>
+    Public Sub SwitchIsHandedOnToComet()
+        StartLocis("NAME=PROG1;", "/run")
+        Assert.Equal("/RUN /HIde", CometLog())
+        Assert.False(locis.HasExited)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If locis IsNot Nothing AndAlso Not locis.HasExited Then locis.Kill()
         Directory.Delete(folder, True)
