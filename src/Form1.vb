@@ -105,8 +105,9 @@ End Sub
 
         '    'run comet
         fullpath = system.windows.forms.application.startuppath + "\COMET.EXE "
-        ' With no item selected, pngm is Nothing and the command ends in "/PN=".
+        ' With no item selected there is no program to run, so nothing is started.
         pngm = ListBox2.SelectedItem
+        If pngm Is Nothing Then Exit Sub
         fullpath = Trim(fullpath) + " " + "/HIDE" + " " + "/PN=" + pngm 'ADD STRING
         Environment.CurrentDirectory = Application.StartupPath
         Dim ret As Int32
