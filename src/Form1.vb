@@ -24,7 +24,7 @@ End Sub
     ''' Runs when InitializeComponent sets CANCEL2.Text, so this is the startup code. ListBox2 must
     ''' be created before that assignment.
     ''' </summary>
-    Private Sub PROCEED2_PAINT(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CANCEL2.TextChanged
+    Private Sub CANCEL2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CANCEL2.TextChanged
         DIM STR,fullpath,args,PATH2,command,MATERIALNAME,item,itemu,itemu2,itemu3,itemu4,PATH,PNAME As string
         dim sizeofprog,SIZE,LENGHT as integer
 
