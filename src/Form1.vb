@@ -100,15 +100,15 @@ End Sub
 
     'execute program listed on comet.ini
     Private Sub ListBox2_DOUBLE(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.DoubleClick
-        Dim fullpath, pngm As String
+        Dim fullpath, pname As String
         Dim starts As Object
 
         '    'run comet
         fullpath = system.windows.forms.application.startuppath + "\COMET.EXE "
         ' With no item selected there is no program to run, so nothing is started.
-        pngm = ListBox2.SelectedItem
-        If pngm Is Nothing Then Exit Sub
-        fullpath = Trim(fullpath) + " " + "/HIDE" + " " + "/PN=" + pngm 'ADD STRING
+        pname = ListBox2.SelectedItem
+        If pname Is Nothing Then Exit Sub
+        fullpath = Trim(fullpath) + " " + "/HIDE" + " " + "/PN=" + pname 'ADD STRING
         Environment.CurrentDirectory = Application.StartupPath
         Dim ret As Int32
         ret = Shell(fullpath, 1)
