@@ -49,7 +49,7 @@ End Sub
             fullpath=trim(fullpath)+" "+ args    
             Environment.CurrentDirectory = Application.StartupPath
             dim ret as int32
-            ret=Shell(fullpath, 1)
+            ret=Shell(fullpath, AppWinStyle.NormalFocus)
            
             end if
 
@@ -111,7 +111,7 @@ End Sub
         fullpath = Trim(fullpath) + " " + "/HIDE" + " " + "/PN=" + pname 'ADD STRING
         Environment.CurrentDirectory = Application.StartupPath
         Dim ret As Int32
-        ret = Shell(fullpath, 1)
+        ret = Shell(fullpath, AppWinStyle.NormalFocus)
 
 
     Application.Exit()
